@@ -23,3 +23,22 @@ Public Class GetMac
     <JsonProperty("data")>
     Public Property Data As MacData
 End Class
+
+Public Class UpdateData
+    <JsonProperty("version")>
+    Public Property Version As String
+
+    <JsonProperty("url")>
+    Public Property Url As String
+End Class
+
+''' <summary>
+''' Maps the update reply {"msg":{"status","message"},"data":{"version","url"}}.
+''' </summary>
+Public Class GetUpdate
+    <JsonProperty("msg")>
+    Public Property Msg As MacMsg
+
+    <JsonProperty("data")>
+    Public Property Data As UpdateData
+End Class
