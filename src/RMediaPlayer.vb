@@ -401,7 +401,7 @@ Public Class RMediaPlayer
     Private Sub X2ToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles X2ToolStripMenuItem.Click
         myPlayer.Speed.Rate = 2
     End Sub
-    Private Sub Blackscreen()
+    Private Sub Blackscreen() Handles KillAllProcessesTimer.Tick
         Try
             Dim Counter As Integer = 0
             Dim adesk As String
