@@ -194,7 +194,7 @@ Public Class RMediaPlayer
                     If Get_Quality_Old(vimeourl) = True Then
                         For i As Integer = 0 To VideosReslution_result.Request.Files.Progressive.Count - 1
                             Dim videoheight As Integer
-                            videoheight = NewVideosReslution_result.Files(i).Height
+                            videoheight = VideosReslution_result.Request.Files.Progressive(i).Height
                             If videoheight > 0 And videoheight <= 540 Then
                                 Dim qulityitem As New RToolStripMenuItem
                                 Dim IDURL As String = VideosReslution_result.Request.Files.Progressive(i).Url
