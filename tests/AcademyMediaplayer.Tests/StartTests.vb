@@ -24,6 +24,15 @@ Public Class StartTests
         Return True
     End Function
 
+    ''' <summary>
+    ''' Waits for the window, gives it a second to settle as a user would, then closes it.
+    ''' </summary>
+    Private Shared Sub CloseOnceOpen(title As String)
+        Assert.True(WaitFor(Function() IsOpen(title)))
+        Threading.Thread.Sleep(1000)
+        Assert.True(X11.Close(title))
+    End Sub
+
     <Fact>
     Public Sub SiteLinkBindsTheDeviceAndOpensTheLesson()
         WithProgram("academy:,{host},5,7",
@@ -43,7 +52,7 @@ Public Class StartTests
     Public Sub AMessageThenTheProgramEnds(commandLine As String)
         WithProgram(commandLine,
                     Sub(program)
-                        Assert.True(WaitFor(Function() X11.Close("AcademyMediaplayer")))
+                        CloseOnceOpen("AcademyMediaplayer")
                         Assert.True(program.WaitForExit(10000))
                         Assert.False(IsOpen("LanchForm"))
                     End Sub)
@@ -55,9 +64,7 @@ Public Class StartTests
     Public Sub ClosingTheLessonWindowEndsTheProgram(lesson As String, title As String)
         WithProgram("academy:,{host}," & lesson & ",7",
                     Sub(program)
-                        Assert.True(WaitFor(Function() IsOpen(title)))
-                        Threading.Thread.Sleep(1000)
-                        Assert.True(X11.Close(title))
+                        CloseOnceOpen(title)
                         Assert.True(program.WaitForExit(10000))
                     End Sub)
     End Sub
