@@ -164,7 +164,7 @@ Public Class LanchForm
                 VideoUrl = media_result.Data(0).Url
                 Youtubeid = media_result.Data(0).youtube
                 Token = media_result.Data(0).token
-                VideoType = media_result.Data(0).youtube
+                VideoType = media_result.Data(0).provider
                 Videotitel = media_result.Data(0).Title
                 Return True
             Else

@@ -11,10 +11,10 @@ Public Class mediaDatum
     <JsonPropertyAttribute("token")>
     Public Property token As String
 
-    <JsonPropertyAttribute("youtube_id")>
+    <JsonPropertyAttribute("provider")>
     Public Property provider As String
 
-    <JsonPropertyAttribute("provider")>
+    <JsonPropertyAttribute("youtube_id")>
     Public Property youtube As String
 End Class
 
