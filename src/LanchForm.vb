@@ -155,6 +155,7 @@ Public Class LanchForm
                 request = New RestRequest(Method.POST)
                 request.AlwaysMultipartFormData = True
                 request.AddParameter("mid", mid)
+                request.AddParameter("vimeoChange", 1)
                 response = client.Execute(request)
             End If
             Dim ResponseContent As String = response.Content
