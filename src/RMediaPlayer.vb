@@ -92,6 +92,7 @@ Public Class RMediaPlayer
     ''' change shows on the next paint.
     ''' </summary>
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
+        MyBase.OnPaint(e)
         PlayPauseBtn.IconColor = IconsColor
         BackwordIconButton.IconColor = IconsColor
         ForwardIconButton.IconColor = IconsColor
@@ -113,11 +114,10 @@ Public Class RMediaPlayer
         Try
             Dim request As HttpWebRequest = CType(WebRequest.Create(vurl), HttpWebRequest)
             request.Headers.Add("Authorization", "bearer " & token)
-            Dim response As WebResponse = request.GetResponse()
-            Dim reader As New IO.StreamReader(response.GetResponseStream())
-            Dim responseFromServer As String = reader.ReadToEnd()
-            reader.Close()
-            response.Close()
+            Dim responseFromServer As String
+            Using response As WebResponse = request.GetResponse(), reader As New IO.StreamReader(response.GetResponseStream())
+                responseFromServer = reader.ReadToEnd()
+            End Using
             Dim data_body As String = responseFromServer
             NewVideosReslution_result = JsonConvert.DeserializeObject(Of NewVideosReslution)(data_body)
             Return True
@@ -243,7 +243,7 @@ Public Class RMediaPlayer
             Case StopReason.Finished
             Case StopReason.UserStop
             Case StopReason.Error
-                MsgBox(CType(StopReason.Error, StopReason).ToString)
+                MsgBox(myPlayer.LastErrorString)
             Case Else
         End Select
     End Sub
