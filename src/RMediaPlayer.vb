@@ -161,15 +161,14 @@ Public Class RMediaPlayer
                             qulityitem.Name = ("ToolStripMenuItem" & i.ToString)
                             qulityitem.Text = resloution
                             qulityitem.Url = IDURL
-                            ' Each qualifying entry overwrites VideoSRC, so after the loop it
-                            ' holds the last qualifying entry in list order. The 540p entry is the
-                            ' one marked checked.
+                            ' Each qualifying entry overwrites VideoSRC until the 540p entry,
+                            ' which is marked checked and kept whatever the list order.
                             If videoheight = 540 Then
                                 VideoSRC = IDURL
                                 qulityitem.Checked = True
                             ElseIf videoheight > 540 Then
 
-                            Else
+                            ElseIf Not QToolStripMenuItem1.DropDownItems.Cast(Of ToolStripMenuItem).Any(Function(item) item.Checked) Then
                                 VideoSRC = IDURL
                             End If
                             ' The lambda captures this qulityitem, so each entry plays its own
@@ -207,7 +206,7 @@ Public Class RMediaPlayer
                                     qulityitem.Checked = True
                                 ElseIf videoheight > 540 Then
 
-                                Else
+                                ElseIf Not QToolStripMenuItem1.DropDownItems.Cast(Of ToolStripMenuItem).Any(Function(item) item.Checked) Then
                                     VideoSRC = IDURL
                                 End If
                                 AddHandler qulityitem.Click, Sub()

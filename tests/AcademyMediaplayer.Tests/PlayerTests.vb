@@ -21,14 +21,29 @@ Public Class PlayerTests
 
     <Fact>
     Public Sub ListsQualitiesUpTo540pAndPlays540p()
+        Dim config = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(config, "{""request"":{""files"":{""progressive"":[{""height"":360,""url"":""http://cdn/360.mp4""},{""height"":540,""url"":""http://cdn/540.mp4""}]}}}")
         Assert.Empty(Ui.Run(Sub()
                                 Dim player = OpenLesson("token-of-video-5").RMediaPlayer1
                                 Assert.Equal({"240p", "360p", "540p"}, Qualities(player))
                                 Assert.Equal({"540p"}, Qualities(player, True))
                                 Assert.Equal("http://" & Host & "/media/5-540p.mp4", player.VideoSRC)
                                 Assert.Equal(IconChar.Pause, player.PlayPauseBtn.IconChar)
+                                ' Files listed from the highest down: 540p still plays.
+                                SyncLock Server.Data
+                                    Server.Data("videos")("5")("files") = New Newtonsoft.Json.Linq.JArray(Server.Data("videos")("5")("files").Reverse())
+                                End SyncLock
+                                player.Get_Reslution_from_vimeo("http://" & Host & "/videos/5", 1, "token-of-video-5")
+                                Assert.Equal({"540p", "360p", "240p"}, Qualities(player))
+                                Assert.Equal({"540p"}, Qualities(player, True))
+                                Assert.Equal("http://" & Host & "/media/5-540p.mp4", player.VideoSRC)
+                                ' The plain-JSON file list (urltype 0) is read from its own entries.
+                                Assert.True(player.Get_Reslution_from_vimeo(New Uri(config).AbsoluteUri, 0))
+                                Assert.Equal({"360p", "540p"}, Qualities(player))
+                                Assert.Equal("http://cdn/540.mp4", player.VideoSRC)
                                 player.ParentForm.Hide()
                             End Sub))
+        IO.File.Delete(config)
     End Sub
 
     <Fact>
