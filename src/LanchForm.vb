@@ -184,9 +184,9 @@ Public Class LanchForm
             Select Case (cmdArgument)
 
                 Case Is <> "" : Dim args() As String = cmdArgument.Split({","}, StringSplitOptions.None)
-                    BasURl = args(1).ToString()
-                    MediaId = args(2).ToString()
-                    Userid = args(3).ToString()
+                    BasURl = args(1)
+                    MediaId = args(2)
+                    Userid = args(3)
                     Return True
 
                 Case Else

@@ -6,8 +6,8 @@ Public Class Mediaplayer
     <Runtime.InteropServices.DllImport("user32.dll")>
     Public Shared Function SetWindowDisplayAffinity(ByVal hwnd As IntPtr, ByVal dwAffinity As UInt32) As UInt32
     End Function
-    Private protocole As String = ("http://")
-    Private protocole_s As String = ("https://")
+    Private protocole As String = "http://"
+    Private protocole_s As String = "https://"
     Private Mac_result As New GetMac
     Private media_result As New GetMediaDtl
     Private BaseURl As String
@@ -57,14 +57,14 @@ Public Class Mediaplayer
             Dim recevied_Url As String
             recevied_Url = Command()
             Select Case recevied_Url
-                Case "".ToString
+                Case ""
                     MessageBox.Show("يرجى تشغيل الحصص من خلال الموقع الالكتروني", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End
                 Case Else
-                    Dim parts As String() = recevied_Url.Split(New String(0) {","}, StringSplitOptions.None)
-                    BasURl = parts(1).ToString()
-                    MediaId = parts(2).ToString()
-                    Userid = parts(3).ToString()
+                    Dim parts As String() = recevied_Url.Split({","}, StringSplitOptions.None)
+                    BasURl = parts(1)
+                    MediaId = parts(2)
+                    Userid = parts(3)
                     Return True
             End Select
         Catch ex As Exception
