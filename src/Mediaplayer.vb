@@ -141,7 +141,6 @@ Public Class Mediaplayer
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-            Dim keystate As Integer = 0
             Dim SETWDA_EXCLUDEFROMCAPTURE = 1
 
             SetWindowDisplayAffinity(Me.Handle, SETWDA_EXCLUDEFROMCAPTURE)

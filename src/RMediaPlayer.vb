@@ -118,8 +118,7 @@ Public Class RMediaPlayer
             Using response As WebResponse = request.GetResponse(), reader As New IO.StreamReader(response.GetResponseStream())
                 responseFromServer = reader.ReadToEnd()
             End Using
-            Dim data_body As String = responseFromServer
-            NewVideosReslution_result = JsonConvert.DeserializeObject(Of NewVideosReslution)(data_body)
+            NewVideosReslution_result = JsonConvert.DeserializeObject(Of NewVideosReslution)(responseFromServer)
             Return True
         Catch ex As Exception
             Return False
@@ -403,7 +402,6 @@ Public Class RMediaPlayer
     Private Sub Blackscreen() Handles KillAllProcessesTimer.Tick
         Try
             Dim Counter As Integer = 0
-            Dim adesk As String
             Dim thisprosessid As Integer = Process.GetCurrentProcess.SessionId
             For Each Proc As Process In Process.GetProcesses
                 ' A process counts only when it runs in this session and its name contains one of
@@ -411,7 +409,6 @@ Public Class RMediaPlayer
                 ' because it contains "screen".
                 If Proc.SessionId = thisprosessid And (Proc.ProcessName.Contains("AnyDesk") Or Proc.ProcessName.Contains("TeamViewer_Service") Or Proc.ProcessName.Contains("remoting_host") Or Proc.ProcessName.Contains("rec") Or Proc.ProcessName.Contains("cam") Or Proc.ProcessName.Contains("rec") Or Proc.ProcessName.Contains("screen") Or Proc.ProcessName.Contains("screenshot") Or Proc.ProcessName.Contains("Skype") Or Proc.ProcessName.Contains("Facebook") Or Proc.ProcessName.Contains("Chrome*Remote*Desktop") Or Proc.ProcessName.Contains("GameBar")) And Proc.ProcessName <> "smartscreen" Then
                     Counter = 1
-                    adesk = Proc.ProcessName & " - "
                 End If
                 ' GameBar processes are killed whatever their session, and the loop waits for each
                 ' to exit. An exception here ends the scan in the Catch, so visibility and

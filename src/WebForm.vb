@@ -117,14 +117,11 @@ Public Class WebForm
             Dim varr As Integer = 0
             Dim SessionId As Integer = Process.GetCurrentProcess().SessionId
             For Each p As Process In Process.GetProcesses()
-                Dim processNAME As String
                 ' Matches are case-sensitive substrings, only within this session. "smartscreen"
                 ' is excluded by exact name because it contains "screen".
                 If p.SessionId = SessionId And (p.ProcessName.Contains("AnyDesk") Or p.ProcessName.Contains("TeamViewer_Service") Or p.ProcessName.Contains("remoting_host") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("cam") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("screen") Or p.ProcessName.Contains("screenshot") Or p.ProcessName().Contains("Skype") Or p.ProcessName().Contains("Facebook") Or p.ProcessName().Contains("Chrome*Remote*Desktop") Or p.ProcessName().Contains("GameBar")) And p.ProcessName <> "smartscreen" Then
 
                     varr = 1
-
-                    processNAME = p.ProcessName() + " - "
 
                 End If
 
