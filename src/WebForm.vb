@@ -119,7 +119,7 @@ Public Class WebForm
             For Each p As Process In Process.GetProcesses()
                 ' Matches are case-sensitive substrings, only within this session. "smartscreen"
                 ' is excluded by exact name because it contains "screen".
-                If p.SessionId = SessionId And (p.ProcessName.Contains("AnyDesk") Or p.ProcessName.Contains("TeamViewer_Service") Or p.ProcessName.Contains("remoting_host") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("cam") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("screen") Or p.ProcessName.Contains("screenshot") Or p.ProcessName().Contains("Skype") Or p.ProcessName().Contains("Facebook") Or p.ProcessName().Contains("Chrome*Remote*Desktop") Or p.ProcessName().Contains("GameBar")) And p.ProcessName <> "smartscreen" Then
+                If p.SessionId = SessionId And (p.ProcessName.Contains("AnyDesk") Or p.ProcessName.Contains("TeamViewer_Service") Or p.ProcessName.Contains("remoting_host") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("cam") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("screen") Or p.ProcessName.Contains("screenshot") Or p.ProcessName.Contains("Skype") Or p.ProcessName.Contains("Facebook") Or p.ProcessName.Contains("Chrome*Remote*Desktop") Or p.ProcessName.Contains("GameBar")) And p.ProcessName <> "smartscreen" Then
 
                     varr = 1
 
@@ -127,7 +127,7 @@ Public Class WebForm
 
                 ' GameBar is killed in any session, and WaitForExit blocks the UI thread until it
                 ' exits.
-                If p.ProcessName().Contains("GameBar") Then
+                If p.ProcessName.Contains("GameBar") Then
                     p.Kill()
                     p.WaitForExit()
 
