@@ -138,7 +138,7 @@ Public Class Mediaplayer
     End Property
 
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub Mediaplayer_Load(sender As Object, e As EventArgs) Handles Me.Load
         Try
             Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
             Dim SETWDA_EXCLUDEFROMCAPTURE = 1

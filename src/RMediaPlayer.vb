@@ -402,12 +402,12 @@ Public Class RMediaPlayer
     Private Sub Blackscreen() Handles KillAllProcessesTimer.Tick
         Try
             Dim Counter As Integer = 0
-            Dim thisprosessid As Integer = Process.GetCurrentProcess.SessionId
+            Dim thisSessionId As Integer = Process.GetCurrentProcess.SessionId
             For Each Proc As Process In Process.GetProcesses
                 ' A process counts only when it runs in this session and its name contains one of
                 ' these fragments. Contains is case-sensitive, and "smartscreen" is excluded
                 ' because it contains "screen".
-                If Proc.SessionId = thisprosessid And (Proc.ProcessName.Contains("AnyDesk") Or Proc.ProcessName.Contains("TeamViewer_Service") Or Proc.ProcessName.Contains("remoting_host") Or Proc.ProcessName.Contains("rec") Or Proc.ProcessName.Contains("cam") Or Proc.ProcessName.Contains("rec") Or Proc.ProcessName.Contains("screen") Or Proc.ProcessName.Contains("screenshot") Or Proc.ProcessName.Contains("Skype") Or Proc.ProcessName.Contains("Facebook") Or Proc.ProcessName.Contains("Chrome*Remote*Desktop") Or Proc.ProcessName.Contains("GameBar")) And Proc.ProcessName <> "smartscreen" Then
+                If Proc.SessionId = thisSessionId And (Proc.ProcessName.Contains("AnyDesk") Or Proc.ProcessName.Contains("TeamViewer_Service") Or Proc.ProcessName.Contains("remoting_host") Or Proc.ProcessName.Contains("rec") Or Proc.ProcessName.Contains("cam") Or Proc.ProcessName.Contains("rec") Or Proc.ProcessName.Contains("screen") Or Proc.ProcessName.Contains("screenshot") Or Proc.ProcessName.Contains("Skype") Or Proc.ProcessName.Contains("Facebook") Or Proc.ProcessName.Contains("Chrome*Remote*Desktop") Or Proc.ProcessName.Contains("GameBar")) And Proc.ProcessName <> "smartscreen" Then
                     Counter = 1
                 End If
                 ' GameBar processes are killed whatever their session, and the loop waits for each

@@ -67,7 +67,7 @@ Public Class WebForm
 
     Private hookID As IntPtr
 
-    Private Sub Form1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress, WebView21.KeyPress
+    Private Sub WebForm_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress, WebView21.KeyPress
         If e.KeyChar = "{"c Then
             e.Handled = True
         End If
@@ -96,7 +96,7 @@ Public Class WebForm
 
     End Sub
 
-    Private Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub WebForm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         If e.Button = Windows.Forms.MouseButtons.Right Then
         End If
     End Sub
@@ -114,14 +114,14 @@ Public Class WebForm
     Private Sub Blackscreen()
 
         Try
-            Dim varr As Integer = 0
+            Dim Counter As Integer = 0
             Dim SessionId As Integer = Process.GetCurrentProcess().SessionId
             For Each p As Process In Process.GetProcesses()
                 ' Matches are case-sensitive substrings, only within this session. "smartscreen"
                 ' is excluded by exact name because it contains "screen".
                 If p.SessionId = SessionId And (p.ProcessName.Contains("AnyDesk") Or p.ProcessName.Contains("TeamViewer_Service") Or p.ProcessName.Contains("remoting_host") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("cam") Or p.ProcessName.Contains("rec") Or p.ProcessName.Contains("screen") Or p.ProcessName.Contains("screenshot") Or p.ProcessName.Contains("Skype") Or p.ProcessName.Contains("Facebook") Or p.ProcessName.Contains("Chrome*Remote*Desktop") Or p.ProcessName.Contains("GameBar")) And p.ProcessName <> "smartscreen" Then
 
-                    varr = 1
+                    Counter = 1
 
                 End If
 
@@ -134,14 +134,14 @@ Public Class WebForm
                 End If
             Next
             ' Checked every 1000 ms, so the lesson reappears on the first tick with no match.
-            If varr >= 1 Then
+            If Counter >= 1 Then
 
                 WebView21.Visible = False
                 Me.Label2.Visible = True
                 Me.IconPictureBox1.Visible = True
 
             Else
-                varr = 0
+                Counter = 0
                 WebView21.Visible = True
                 Me.Label2.Visible = False
                 Me.IconPictureBox1.Visible = False
