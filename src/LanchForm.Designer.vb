@@ -1,4 +1,3 @@
-Imports System.Drawing.Text
 Imports System.Drawing
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>

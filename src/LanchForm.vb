@@ -2,8 +2,6 @@ Imports Newtonsoft.Json
 Imports RestSharp
 Imports System.Net
 Imports System.Runtime.InteropServices
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Window
 
 Public Class LanchForm
     Private protocole As String = "http://"
