@@ -157,7 +157,7 @@ Public Class RMediaPlayer
                             Dim qulityitem As New RToolStripMenuItem
                             Dim IDURL As String = NewVideosReslution_result.Files(i).Link
                             Dim resloution As String = videoheight & "p"
-                            qulityitem.Name = ("ToolStripMenuItem" & i.ToString)
+                            qulityitem.Name = "ToolStripMenuItem" & i
                             qulityitem.Text = resloution
                             qulityitem.Url = IDURL
                             ' Each qualifying entry overwrites VideoSRC until the 540p entry,
@@ -197,7 +197,7 @@ Public Class RMediaPlayer
                                 Dim qulityitem As New RToolStripMenuItem
                                 Dim IDURL As String = VideosReslution_result.Request.Files.Progressive(i).Url
                                 Dim resloution As String = videoheight & "p"
-                                qulityitem.Name = ("ToolStripMenuItem" & i.ToString)
+                                qulityitem.Name = "ToolStripMenuItem" & i
                                 qulityitem.Text = resloution
                                 qulityitem.Url = IDURL
                                 If videoheight = 540 Then
